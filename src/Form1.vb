@@ -25,8 +25,8 @@ Public Class Form1
     '--------------------CHANGE CODE BELOW BY MODDER IF NEEDED--------------------------------------------------------
     Dim webpage As String = "http://forum.minecraftuser.jp/viewtopic.php?f=13&t=4959"
     Dim modIs As String = ("MiniSlots")
-    Dim aboutdownload As String = "https://downloads.example/MiniSlots1.2.5.txt"
-    Dim mod_download As String = "https://downloads.example/MiniSlots1.2.5.zip"
+    Dim aboutdownload As String = ConfigurationManager.AppSettings("downloads") + "MiniSlots1.2.5.txt"
+    Dim mod_download As String = ConfigurationManager.AppSettings("downloads") + "MiniSlots1.2.5.zip"
     Dim modtemp As String = appdata + "\brivanor\mod_temp\MiniSlots1.2.5.zip"
     Dim version As String = "v1"
     Dim msgboxname As String = modIs + " Mod Installed"
