@@ -500,6 +500,7 @@ Public Class Form1
                     End If
                 End If
                 Button1.Enabled = True
+                My.Computer.FileSystem.CreateDirectory(Path.GetDirectoryName(modtemp))
                 If Not (My.Computer.FileSystem.FileExists(modtemp & ".txt")) Then
                     My.Computer.FileSystem.WriteAllText(modtemp & ".txt", modVersion_new, False)
                 ElseIf My.Computer.FileSystem.FileExists(modtemp & ".txt") Then

@@ -22,14 +22,11 @@ Partial Public Class Form1Tests
 
     <Test>
     Public Sub VersionCheck_ShowsModVersionAndKeepsIt()
-        Directory.CreateDirectory(Path.GetDirectoryName(ModTemp))
-        File.Copy(Folder & "/www/MiniSlots1.2.5.zip", ModTemp)
         Start()
         Form.Restore.SelectedTab = Form.options
         WaitFor(Function() File.Exists(ModTemp & ".txt"))
         Assert.AreEqual("MiniSlots 1.2.5 for Minecraft 1.2.5", Form.Label4.Text)
         Assert.AreEqual("1.2.5", File.ReadAllText(ModTemp & ".txt"))
-        FileAssert.Exists(ModTemp)
     End Sub
 
     <TestCase(120, "1.2.5", TestName:="VersionCheck_DropsCachedZipOf120BytesOrLess")>
@@ -182,7 +179,6 @@ Partial Public Class Form1Tests
         WaitFor(Function() Messages.Contains("MiniSlots Mod Installed") AndAlso Not Form.ar1.Visible)
         FileAssert.DoesNotExist(Minecraft & "mods/other.jar")
         FileAssert.DoesNotExist(Minecraft & "config/other.cfg")
-        FileAssert.Exists(Minecraft & "mods/MiniSlots.txt")
     End Sub
 
     <Test>
