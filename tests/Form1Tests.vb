@@ -76,7 +76,7 @@ Partial Public Class Form1Tests
         Reply("MiniSlots Mod Installed", "OK")
         Start()
         Form.Button1.PerformClick()
-        WaitFor(Function() Messages.Contains("MiniSlots Mod Installed") AndAlso Not Form.ar1.Visible)
+        WaitForInstalled()
         FileAssert.Exists(Folder & "/ICSharpCode.SharpZipLib.dll")
         FileAssert.Exists(ModTemp)
         Dim jar As List(Of String) = Entries(Minecraft & "bin/minecraft.jar")
@@ -97,7 +97,7 @@ Partial Public Class Form1Tests
         Reply("MiniSlots Mod Installed", "OK")
         Start()
         Form.Button1.PerformClick()
-        WaitFor(Function() Messages.Contains("MiniSlots Mod Installed") AndAlso Not Form.ar1.Visible)
+        WaitForInstalled()
         Dim backup As String = Directory.GetFiles(Folder & "/C:/Minecraft_Backup").Single()
         StringAssert.IsMatch("^\d\d-\d\d-\d{4}@\d{3,4} \(Before Installing MiniSlots\)\.zip$", Path.GetFileName(backup))
         CollectionAssert.AreEqual({"bin/minecraft.jar"}, Entries(backup))
@@ -176,7 +176,7 @@ Partial Public Class Form1Tests
         Form.emptyconfigchck.Checked = True
         CollectionAssert.AreEqual({"Checking this box will delete all files in the mods folder!", "Checking this box will delete all files in the config folder!"}, Messages)
         Form.Button1.PerformClick()
-        WaitFor(Function() Messages.Contains("MiniSlots Mod Installed") AndAlso Not Form.ar1.Visible)
+        WaitForInstalled()
         FileAssert.DoesNotExist(Minecraft & "mods/other.jar")
         FileAssert.DoesNotExist(Minecraft & "config/other.cfg")
     End Sub
@@ -194,6 +194,6 @@ Partial Public Class Form1Tests
         Threading.Monitor.Exit("runner2")
         Assert.IsTrue(Form.Visible)
         CollectionAssert.Contains(Messages, "Please wait until installation finishes.")
-        WaitFor(Function() Messages.Contains("MiniSlots Mod Installed") AndAlso Not Form.ar1.Visible)
+        WaitForInstalled()
     End Sub
 End Class

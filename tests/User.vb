@@ -68,6 +68,10 @@ Partial Public Class Form1Tests
         Loop
     End Sub
 
+    Private Sub WaitForInstalled()
+        WaitFor(Function() Messages.Contains("MiniSlots Mod Installed") AndAlso Not Form.ar1.Visible)
+    End Sub
+
     ' Answers the dialog whose text holds fragment with button, after typing fileName into its File name box.
     Private Sub Reply(fragment As String, button As String, Optional fileName As String = Nothing)
         replies(fragment) = Sub(box)
