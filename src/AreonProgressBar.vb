@@ -62,9 +62,9 @@ Public Class AreonProgressBar
             Dim mode = If(Orientation = Direction.Vertical, Drawing2D.LinearGradientMode.Vertical, Drawing2D.LinearGradientMode.Horizontal)
             Using brush As New Drawing2D.LinearGradientBrush(ClientRectangle, PrimaryColor, SecondaryColor, mode)
                 If GradientStyle = GradientOrientation.Highlight Then brush.SetBlendTriangularShape(0.5F)
-                Dim stepSize As Integer = If(SegmentSize > 0, SegmentSize + SegmentGap, filled)
-                For x As Integer = 0 To filled - 1 Step stepSize
-                    g.FillRectangle(brush, x, 0, Math.Min(If(SegmentSize > 0, SegmentSize, filled), filled - x), Height)
+                Dim segment As Integer = If(SegmentSize > 0, SegmentSize, filled)
+                For x As Integer = 0 To filled - 1 Step segment + SegmentGap
+                    g.FillRectangle(brush, x, 0, Math.Min(segment, filled - x), Height)
                 Next
             End Using
             If ShowGloss Then
