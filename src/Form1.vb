@@ -116,33 +116,41 @@ Public Class Form1
     End Sub
     Sub backup()
         SyncLock "runner"
+            Try
 
-            MsgBox("Depending on how many world saves you have and how big they are the backup might take a while. Please be Patient")
-
-
-            If Not System.IO.Directory.Exists("C:\Minecraft_Backup\") Then
-                System.IO.Directory.CreateDirectory("C:\Minecraft_Backup\")
-            End If
-
-            Invoke(Sub() ar1.Text = "packing backup files")
-            Dim myDate As String = Format(Now, "dd-MM-yyyy")
-            Dim myTime As String = Format(Now, "Hmm")
-            Dim zippedFolderName As String = myDate + "@" + myTime
-            Dim name As String = backupname
-            Dim zipname As String
+                MsgBox("Depending on how many world saves you have and how big they are the backup might take a while. Please be Patient")
 
 
-            Invoke(Sub() ar1.Text = "removing tga files")
-            If (My.Computer.FileSystem.FileExists(appdata & "\.minecraft\screenshots\*.tga")) Then
-                Kill(appdata & "\.minecraft\screenshots\*.tga")
-            End If
-            zipname = "C:\Minecraft_Backup\" & zippedFolderName & " (" & name & ").zip"
-            Invoke(Sub() ar1.Text = "compressing backup files")
-            Dim fz As New ICSharpCode.SharpZipLib.Zip.FastZip
-            fz.CreateZip(zipname, minecraft1Path, True, "")
+                If Not System.IO.Directory.Exists("C:\Minecraft_Backup\") Then
+                    System.IO.Directory.CreateDirectory("C:\Minecraft_Backup\")
+                End If
 
-            MsgBox("A backup of your Minecraft has been created." & vbNewLine & vbNewLine & "It can be found by going to C:\Minecraft_Backup")
-            Invoke(Sub() callInstaller())
+                Invoke(Sub() ar1.Text = "packing backup files")
+                Dim myDate As String = Format(Now, "dd-MM-yyyy")
+                Dim myTime As String = Format(Now, "Hmm")
+                Dim zippedFolderName As String = myDate + "@" + myTime
+                Dim name As String = backupname
+                Dim zipname As String
+
+
+                Invoke(Sub() ar1.Text = "removing tga files")
+                If Dir(appdata & "\.minecraft\screenshots\*.tga") <> "" Then
+                    Kill(appdata & "\.minecraft\screenshots\*.tga")
+                End If
+                zipname = "C:\Minecraft_Backup\" & zippedFolderName & " (" & name & ").zip"
+                Invoke(Sub() ar1.Text = "compressing backup files")
+                Dim fz As New ICSharpCode.SharpZipLib.Zip.FastZip
+                fz.CreateZip(zipname, minecraft1Path, True, "")
+
+                MsgBox("A backup of your Minecraft has been created." & vbNewLine & vbNewLine & "It can be found by going to C:\Minecraft_Backup")
+                Invoke(Sub() callInstaller())
+            Catch ex As Exception
+                MsgBox("Cannot create the backup!" + vbNewLine + ex.Message)
+                Invoke(Sub()
+                           ar1.Visible = False
+                           threadwork = False
+                       End Sub)
+            End Try
         End SyncLock
 
     End Sub
@@ -187,7 +195,7 @@ Public Class Form1
                 Catch ex As Exception
                     MsgBox("Cannot download mod files! Check your internet connection." + vbNewLine + ex.Message)
                     threadwork = False
-                    ar1.Visible = False
+                    Invoke(Sub() ar1.Visible = False)
                     Dim cleanupThread As New System.Threading.Thread(AddressOf tempclear)
                     cleanupThread.Start()
                     Return
@@ -335,6 +343,11 @@ Public Class Form1
                        End Sub)
 
             Catch ex As Exception
+                MsgBox(modIs + " Mod could not be installed!" + vbNewLine + ex.Message)
+                Invoke(Sub()
+                           ar1.Visible = False
+                           threadwork = False
+                       End Sub)
             End Try
         End SyncLock
     End Sub
@@ -366,14 +379,14 @@ Public Class Form1
             Dim Result As MsgBoxResult = MsgBox("Are you sure you wish to restore to earlier backup?", vbYesNo)
 
             If Result = vbYes Then
+                If TextBox1.Text = "" Then
+                    MsgBox("Please select a backup before trying to restore.")
+                    Return
+                End If
                 'Delete old minecraft files
                 If (My.Computer.FileSystem.DirectoryExists(mods1Path)) Then
                     My.Computer.FileSystem.DeleteDirectory(mods1Path, FileIO.DeleteDirectoryOption.DeleteAllContents)
                     My.Computer.FileSystem.CreateDirectory(mods1Path)
-                End If
-                If TextBox1.Text = "" Then
-                    MsgBox("Please select a backup before trying to restore.")
-                    Return
                 End If
                 Label3.Text = "Please Wait... Restoring"
                 Label3.Refresh()
@@ -424,8 +437,10 @@ Public Class Form1
             BackgroundWorker1.ReportProgress(100, aboutversion)
             BackgroundWorker1.CancelAsync()
         Catch ex As Exception
-            Timer1.Enabled = False
-            Label4.Text = (modIs) + " " + mineccraftversion
+            Invoke(Sub()
+                       Timer1.Enabled = False
+                       Label4.Text = (modIs) + " " + mineccraftversion
+                   End Sub)
             If My.Computer.FileSystem.FileExists(modtemp) Then
                 Dim fil As System.IO.FileInfo
                 fil = My.Computer.FileSystem.GetFileInfo(modtemp)

@@ -89,6 +89,25 @@ Partial Public Class Form1Tests
         DirectoryAssert.DoesNotExist(Minecraft & "bin/backups/temp/Minecraft_jar")
     End Sub
 
+    ' A cached mod zip that is no zip fails the unpack; a dangling link in .minecraft fails the backup first.
+    <TestCase("No", "MiniSlots Mod could not be installed!", TestName:="InstallMod_FailingUnpack_SaysSoAndStops")>
+    <TestCase("Yes", "Cannot create the backup!", TestName:="InstallMod_FailingBackup_SaysSoAndStops")>
+    Public Sub InstallMod_Failing(backup As String, message As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(ModTemp))
+        File.WriteAllBytes(ModTemp, New Byte(199) {})
+        Shell("ln -s nowhere appdata/.minecraft/options.txt")
+        Reply("Backup Minecraft before installing?", backup)
+        Reply("Depending on how many world saves", "OK")
+        Reply(message, "OK")
+        Reply("Please wait until installation finishes.", "Cancel")
+        Start()
+        Form.Button1.PerformClick()
+        WaitFor(Function() Messages.Any(Function(m) m.StartsWith(message)) AndAlso Not Form.ar1.Visible)
+        CollectionAssert.DoesNotContain(Entries(Minecraft & "bin/minecraft.jar"), "MiniSlots.class")
+        Form.Close()
+        CollectionAssert.DoesNotContain(Messages, "Please wait until installation finishes.")
+    End Sub
+
     <Test>
     Public Sub InstallMod_AnsweredYes_BacksUpMinecraftFirst()
         Reply("Backup Minecraft before installing?", "Yes")
@@ -137,12 +156,15 @@ Partial Public Class Form1Tests
 
     <Test>
     Public Sub Restore_WithoutBackupOrAnsweredNo_Refuses()
+        Directory.CreateDirectory(Minecraft & "mods")
+        File.WriteAllText(Minecraft & "mods/other.jar", "other")
         Reply("Are you sure you wish to restore", "Yes")
         Reply("Please select a backup", "OK")
         Start()
         Form.Restore.SelectedTab = Form.TabPage2
         Form.Button2.PerformClick()
         Assert.AreEqual("Please select a backup before trying to restore.", Messages.Last())
+        FileAssert.Exists(Minecraft & "mods/other.jar")
         Reply("Are you sure you wish to restore", "No")
         Reply("Restore Aborted.", "OK")
         Form.TextBox1.Text = Folder & "/none.zip"
