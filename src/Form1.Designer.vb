@@ -40,7 +40,7 @@ Partial Class Form1
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
-        Me.Restore = New System.Windows.Forms.TabControl()
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.ar1 = New MiniSlots_Mod_Installer.AreonProgressBar()
         Me.Button4 = New MiniSlots_Mod_Installer.AreonButton()
@@ -49,7 +49,7 @@ Partial Class Form1
         Me.TabPage2.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.Restore.SuspendLayout()
+        Me.TabControl1.SuspendLayout()
         Me.SuspendLayout()
         '
         'BackgroundWorker1
@@ -229,16 +229,16 @@ Partial Class Form1
         Me.PictureBox1.TabIndex = 5
         Me.PictureBox1.TabStop = False
         '
-        'Restore
+        'TabControl1
         '
-        Me.Restore.Controls.Add(Me.TabPage1)
-        Me.Restore.Controls.Add(Me.TabPage2)
-        Me.Restore.Controls.Add(Me.options)
-        Me.Restore.Location = New System.Drawing.Point(-4, -1)
-        Me.Restore.Name = "Restore"
-        Me.Restore.SelectedIndex = 0
-        Me.Restore.Size = New System.Drawing.Size(272, 158)
-        Me.Restore.TabIndex = 10
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Controls.Add(Me.TabPage2)
+        Me.TabControl1.Controls.Add(Me.options)
+        Me.TabControl1.Location = New System.Drawing.Point(-4, -1)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(272, 158)
+        Me.TabControl1.TabIndex = 10
         '
         'Timer1
         '
@@ -295,7 +295,7 @@ Partial Class Form1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.DarkGray
         Me.ClientSize = New System.Drawing.Size(260, 149)
-        Me.Controls.Add(Me.Restore)
+        Me.Controls.Add(Me.TabControl1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
@@ -310,7 +310,7 @@ Partial Class Form1
         Me.TabPage2.PerformLayout()
         Me.TabPage1.ResumeLayout(False)
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.Restore.ResumeLayout(False)
+        Me.TabControl1.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
@@ -328,7 +328,7 @@ Partial Class Form1
     Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
-    Friend WithEvents Restore As System.Windows.Forms.TabControl
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

@@ -8,7 +8,7 @@ Partial Public Class Form1Tests
         Start(waitForCheck:=False)
         WaitFor(Function() Form.Visible)
         Assert.AreEqual("MiniSlots Mod Installer", Form.Text)
-        CollectionAssert.AreEqual({"Install", "Restore", "Options"}, Form.Restore.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text))
+        CollectionAssert.AreEqual({"Install", "Restore", "Options"}, Form.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text))
     End Sub
 
     <Test>
@@ -23,7 +23,7 @@ Partial Public Class Form1Tests
     <Test>
     Public Sub VersionCheck_ShowsModVersionAndKeepsIt()
         Start()
-        Form.Restore.SelectedTab = Form.options
+        Form.TabControl1.SelectedTab = Form.options
         WaitFor(Function() File.Exists(ModTemp & ".txt"))
         Assert.AreEqual("MiniSlots 1.2.5 for Minecraft 1.2.5", Form.Label4.Text)
         Assert.AreEqual("1.2.5", File.ReadAllText(ModTemp & ".txt"))
@@ -130,7 +130,7 @@ Partial Public Class Form1Tests
         File.Copy(Folder & "/www/MiniSlots1.2.5.zip", backup)
         Reply("Open", "Open", backup)
         Start()
-        Form.Restore.SelectedTab = Form.TabPage2
+        Form.TabControl1.SelectedTab = Form.TabPage2
         Form.Button4.PerformClick()
         Assert.AreEqual(backup, Form.TextBox1.Text)
     End Sub
@@ -145,7 +145,7 @@ Partial Public Class Form1Tests
         Reply("Are you sure you wish to restore", "Yes")
         Reply("Your backup has been restored.", "OK")
         Start()
-        Form.Restore.SelectedTab = Form.TabPage2
+        Form.TabControl1.SelectedTab = Form.TabPage2
         Form.TextBox1.Text = Folder & "/backup.zip"
         Form.Button2.PerformClick()
         Assert.AreEqual("world", File.ReadAllText(Minecraft & "saves/world/level.dat"))
@@ -161,7 +161,7 @@ Partial Public Class Form1Tests
         Reply("Are you sure you wish to restore", "Yes")
         Reply("Please select a backup", "OK")
         Start()
-        Form.Restore.SelectedTab = Form.TabPage2
+        Form.TabControl1.SelectedTab = Form.TabPage2
         Form.Button2.PerformClick()
         Assert.AreEqual("Please select a backup before trying to restore.", Messages.Last())
         FileAssert.Exists(Minecraft & "mods/other.jar")
@@ -176,11 +176,11 @@ Partial Public Class Form1Tests
     Public Sub RestoreTab_ShowsBackupFolderOnceItExists()
         Shell("rm C:\\Minecraft_Backup")
         Start()
-        Form.Restore.SelectedTab = Form.TabPage2
+        Form.TabControl1.SelectedTab = Form.TabPage2
         Assert.AreEqual("Backup is created before a mod is installed.", Form.Label5.Text)
-        Form.Restore.SelectedTab = Form.TabPage1
+        Form.TabControl1.SelectedTab = Form.TabPage1
         Shell("ln -s C:/Minecraft_Backup C:\\Minecraft_Backup")
-        Form.Restore.SelectedTab = Form.TabPage2
+        Form.TabControl1.SelectedTab = Form.TabPage2
         Assert.AreEqual("C:\Minecraft_Backup", Form.Label5.Text)
     End Sub
 
