@@ -19,7 +19,7 @@ Public Class Form1
     Dim configPath As String = (appdata & "\.minecraft\config\")
     Dim minecraftBackup As String = "C:\Minecraft_Backup"
     Dim threadwork As Boolean
-    Dim tempp() As String
+    Dim versionParts() As String
     Dim version_info As String
     Dim modVersion_Installed, modVersion_new As String
     '--------------------CHANGE CODE BELOW BY MODDER IF NEEDED--------------------------------------------------------
@@ -30,7 +30,7 @@ Public Class Form1
     Dim modtemp As String = appdata + "\brivanor\mod_temp\MiniSlots1.2.5.zip"
     Dim version As String = "v1"
     Dim msgboxname As String = modIs + " Mod Installed"
-    Dim mineccraftversion As String = " for Minecraft 1.2.5"
+    Dim minecraftversion As String = " for Minecraft 1.2.5"
     Dim backupname As String = "Before Installing " + modIs
     '-----------------------------END---------------------------------------------------------------------------------
 
@@ -326,8 +326,8 @@ Public Class Form1
                            ar1.Text = "removing temp files"
                        End Sub)
 
-                Dim thread23 As New System.Threading.Thread(AddressOf tempclear)
-                thread23.Start()
+                Dim tempclearThread As New System.Threading.Thread(AddressOf tempclear)
+                tempclearThread.Start()
                 Invoke(Sub() ar1.Value = 94)
                 Invoke(Sub()
                            ar1.Value = 100
@@ -439,7 +439,7 @@ Public Class Form1
         Catch ex As Exception
             Invoke(Sub()
                        Timer1.Enabled = False
-                       Label4.Text = (modIs) + " " + mineccraftversion
+                       Label4.Text = (modIs) + " " + minecraftversion
                    End Sub)
             If My.Computer.FileSystem.FileExists(modtemp) Then
                 Dim fil As System.IO.FileInfo
@@ -506,9 +506,9 @@ Public Class Form1
             If version_info >= "" Then
 
                 Timer1.Enabled = False
-                tempp = version_info.Split(CType(Nothing, String()), StringSplitOptions.RemoveEmptyEntries)
-                modVersion_new = tempp(2).Trim()
-                Label4.Text = modIs & " " & modVersion_new & mineccraftversion
+                versionParts = version_info.Split(CType(Nothing, String()), StringSplitOptions.RemoveEmptyEntries)
+                modVersion_new = versionParts(2).Trim()
+                Label4.Text = modIs & " " & modVersion_new & minecraftversion
                 If My.Computer.FileSystem.FileExists(modtemp) Then
                     If My.Computer.FileSystem.GetFileInfo(modtemp).Length <= 120 Then
                         My.Computer.FileSystem.DeleteFile(modtemp)
@@ -534,13 +534,13 @@ Public Class Form1
                 End If
 
 
-                If tempp(0) = "" Then
+                If versionParts(0) = "" Then
                     Exit Sub
                 End If
 
-                '---tempp(0) is version number
+                '---versionParts(0) is version number
 
-                If tempp(0) = version Then
+                If versionParts(0) = version Then
 
                     Exit Sub
 
@@ -552,11 +552,11 @@ Public Class Form1
 
                 If Result = vbYes Then
 
-                    '---tempp(1) is the URL
+                    '---versionParts(1) is the URL
 
                     Try
 
-                        Dim pageUrl As String = tempp(1).Trim()
+                        Dim pageUrl As String = versionParts(1).Trim()
                         If pageUrl.StartsWith("http://", StringComparison.OrdinalIgnoreCase) OrElse pageUrl.StartsWith("https://", StringComparison.OrdinalIgnoreCase) Then
                             System.Diagnostics.Process.Start(pageUrl)
                         End If
