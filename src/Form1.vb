@@ -129,7 +129,6 @@ Public Class Form1
                 Dim myDate As String = Format(Now, "dd-MM-yyyy")
                 Dim myTime As String = Format(Now, "Hmm")
                 Dim zippedFolderName As String = myDate + "@" + myTime
-                Dim name As String = backupname
                 Dim zipname As String
 
 
@@ -137,7 +136,7 @@ Public Class Form1
                 If Dir(appdata & "\.minecraft\screenshots\*.tga") <> "" Then
                     Kill(appdata & "\.minecraft\screenshots\*.tga")
                 End If
-                zipname = "C:\Minecraft_Backup\" & zippedFolderName & " (" & name & ").zip"
+                zipname = "C:\Minecraft_Backup\" & zippedFolderName & " (" & backupname & ").zip"
                 Invoke(Sub() ar1.Text = "compressing backup files")
                 Dim fz As New ICSharpCode.SharpZipLib.Zip.FastZip
                 fz.CreateZip(zipname, minecraft1Path, True, "")
@@ -337,8 +336,6 @@ Public Class Form1
                 Invoke(Sub()
                            ar1.Text = " "
                            ar1.Visible = False
-
-                           ar1.Visible = False
                            threadwork = False
                        End Sub)
 
@@ -369,13 +366,6 @@ Public Class Form1
         'restore
         Try
 
-            Dim appdata As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-
-
-            Dim modsPath As String = appdata + "\.minecraft"
-
-            Dim saveName As String = ""
-
             Dim Result As MsgBoxResult = MsgBox("Are you sure you wish to restore to earlier backup?", vbYesNo)
 
             If Result = vbYes Then
@@ -390,10 +380,8 @@ Public Class Form1
                 End If
                 Label3.Text = "Please Wait... Restoring"
                 Label3.Refresh()
-                Label3.Text = "Please Wait... Restoring"
-                saveName = TextBox1.Text
                 Dim fz As New ICSharpCode.SharpZipLib.Zip.FastZip
-                fz.ExtractZip(saveName, minecraft1Path, "")
+                fz.ExtractZip(TextBox1.Text, minecraft1Path, "")
                 Beep()
                 MsgBox("Your backup has been restored.")
                 TextBox1.Text = ""
@@ -409,7 +397,7 @@ Public Class Form1
     End Sub
 
     Private Sub TabPage2_Enter(sender As Object, e As EventArgs) Handles TabPage2.Enter
-        If (My.Computer.FileSystem.DirectoryExists(minecraftBackup)) Then
+        If (My.Computer.FileSystem.DirectoryExists("C:\Minecraft_Backup")) Then
             Label5.Text = minecraftBackup
         End If
     End Sub
