@@ -397,7 +397,7 @@ Public Class Form1
     End Sub
 
     Private Sub TabPage2_Enter(sender As Object, e As EventArgs) Handles TabPage2.Enter
-        If (My.Computer.FileSystem.DirectoryExists("C:\Minecraft_Backup")) Then
+        If (My.Computer.FileSystem.DirectoryExists(minecraftBackup)) Then
             Label5.Text = minecraftBackup
         End If
     End Sub
